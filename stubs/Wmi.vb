@@ -3,7 +3,6 @@
 ' compiles it only off Windows. It answers InstancesOf from this machine's own facts: SMBIOS
 ' strings from /sys/class/dmi/id (or the folder named by DISPINFPC_DMI), the network
 ' interfaces, the machine name and the OS word size.
-Imports System.Net.NetworkInformation
 
 Public Module Wmi
 
