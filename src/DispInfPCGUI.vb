@@ -2,8 +2,8 @@ Option Explicit On
 Option Infer Off
 
 ''' <summary>
-''' Borderless overlay. Load reads the fixed hardware and OS facts once; dome is rerun by Timer1
-''' every 3000 ms to refresh the tool versions, machine name, IP list, width and position.
+''' Borderless overlay. Load reads the fixed hardware and OS facts once; RefreshDisplay is rerun by
+''' Timer1 every 3000 ms to refresh the tool versions, machine name, IP list, width and position.
 ''' </summary>
 Public Class DispInfPCGUI
 
@@ -76,7 +76,7 @@ Public Class DispInfPCGUI
         Lbl_VCI_Mgr.ForeColor = MyColor
 
         MyColor = Nothing
-        dome()
+        RefreshDisplay()
 
     End Sub
 #Region "Déclarations des fonctions externes"
@@ -371,7 +371,7 @@ Public Class DispInfPCGUI
     Dim strVersion As String
     Dim strVerVCI_Mgr As String
 
-    Public Sub dome()
+    Public Sub RefreshDisplay()
         Dim TotalW As Integer
         Dim TotalH As Integer
         Dim CLIP_Var As String
@@ -438,10 +438,10 @@ Public Class DispInfPCGUI
     End Sub
 
     ''' <summary>
-    ''' All WMI and registry reads in dome run on the UI thread at each tick.
+    ''' All WMI and registry reads in RefreshDisplay run on the UI thread at each tick.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        dome()
+        RefreshDisplay()
     End Sub
 
 End Class
